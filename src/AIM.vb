@@ -145,8 +145,11 @@ Public Class AIM
     Public Shared AIM_Run_Laps As New List(Of AIM_Run_Laps)
 
    
+    <DllImport("MatLabXRK-2017-64-ReleaseU.dll", EntryPoint:="get_date_and_time", CharSet:=CharSet.Ansi, SetLastError:=True, CallingConvention:=CallingConvention.Cdecl)> Private Shared Function get_date_and_time_ptr(ByVal idx As Integer) As IntPtr
+    End Function
+
     Public Shared Function get_date_and_time(ByVal idx As Integer) As tm
-        Dim DT As tm
+        Dim DT As tm = Marshal.PtrToStructure(get_date_and_time_ptr(idx), GetType(tm))
         Return DT
     End Function
 

@@ -186,6 +186,7 @@ Public Class AIMDatabase
         , cbCarRun1.SelectedIndexChanged, cbDriverRun1.SelectedIndexChanged, cbEventRun1.SelectedIndexChanged, cbTypeRun1.SelectedIndexChanged
 
         RefreshGrid()
+        If IsNothing(sender.SelectedItem) Then Exit Sub
 
         Select Case sender.name
             Case "cbTrackRun1"
@@ -247,7 +248,7 @@ Public Class AIMDatabase
     Private Sub cbChannels_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbChannels.SelectedIndexChanged
         If IsLoading = True Then Exit Sub
 
-        My.Settings.cbChannels = CType(cbChannels.SelectedItem, CboList).chs_Name
+        My.Settings.cbChannels = If(IsNothing(cbChannels.SelectedItem), "", CType(cbChannels.SelectedItem, CboList).chs_Name)
         My.Settings.Save()
     End Sub
 
