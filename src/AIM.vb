@@ -267,7 +267,7 @@ Public Class AIM
         End If
 
         ptr = close_file_i(idx)
-        str_date = Marshal.PtrToStringAnsi(ptr)
+        Debug.Print("close : " & ptr)
 
     End Sub
 

@@ -177,8 +177,12 @@ Public Class AIMDatabase
             MyGrid.Columns(3).FillWeight = 75
             MyGrid.Columns(4).FillWeight = 50
 
+        Else
+            ' No run matches, so the previous runs are cleared.
+            MyGrid.DataSource = Nothing
         End If
         oDataReader.Close()
+        MyConn.Close()
 
     End Sub
 

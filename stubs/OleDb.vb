@@ -7,6 +7,7 @@ Namespace OleDb
 
     Public Class OleDbConnection
         Friend ReadOnly Connection As SqliteConnection
+        Friend ReadOnly Commands As New List(Of SqliteCommand)
 
         Public Sub New(ByVal connectionString As String)
             Connection = New SqliteConnection(ToSqlite(connectionString))
@@ -14,6 +15,15 @@ Namespace OleDb
 
         Public Sub Open()
             Connection.Open()
+        End Sub
+
+        ''' <summary>
+        ''' SQLite keeps the file open while a command's statement lives, so the commands are disposed
+        ''' first: closing then releases the file, as it does in OLE DB.
+        ''' </summary>
+        Public Sub Close()
+            Commands.ForEach(Sub(command) command.Dispose())
+            Connection.Close()
         End Sub
 
         ''' <summary>
@@ -31,6 +41,7 @@ Namespace OleDb
 
         Public Sub New(ByVal cmdText As String, ByVal connection As OleDbConnection)
             Command = New SqliteCommand(cmdText, connection.Connection)
+            connection.Commands.Add(Command)
         End Sub
 
         Public Function ExecuteReader() As OleDbDataReader
@@ -67,8 +78,13 @@ Namespace OleDb
             Adapter = New SqliteDataAdapter(selectCommandText, OleDbConnection.ToSqlite(selectConnectionString))
         End Sub
 
+        ''' <summary>Fill closes its connection; disposing the command then releases the file, as above.</summary>
         Public Function Fill(ByVal dataTable As DataTable) As Integer
-            Return Adapter.Fill(dataTable)
+            Try
+                Return Adapter.Fill(dataTable)
+            Finally
+                Adapter.SelectCommand.Dispose()
+            End Try
         End Function
     End Class
 

@@ -30,6 +30,19 @@ Public Class AIMDatabaseTests
         ' The row whose ID is 0 stands for all cars.
         window.cbCarRun1.SelectedIndex = window.cbCarRun1.FindStringExact("All cars")
         Assert.Equal(3, GridNames(window).Length)
+
+        ' A choice that matches no run empties the grid.
+        window.cbCarRun1.SelectedIndex = window.cbCarRun1.FindStringExact("Rotax Max")
+        window.cbTrackRun1.SelectedIndex = window.cbTrackRun1.FindStringExact("Wackersdorf")
+        Assert.Empty(GridNames(window))
+
+        ' Each refresh closes its connection to the run database.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+        Dim openFiles = IO.Directory.GetFileSystemEntries("/proc/self/fd").Length
+        window.RefreshGrid()
+        window.RefreshGrid()
+        Assert.Equal(openFiles, IO.Directory.GetFileSystemEntries("/proc/self/fd").Length)
     End Sub
 
     <Fact>

@@ -4,7 +4,22 @@ Public Class AIMTests
 
     <Fact>
     Public Sub ReadAIM_DumpsTheChannelsLapsAndTheSamplesOfChannel10InLap6()
-        WriteRun(Application.StartupPath & "/data/Max_Wackersdorf_a_0618.xrk", 7, "A", "B", "C", "D", "E", "F", "G", "H", "I", "J", "K")
+        Dim file = Application.StartupPath & "/data/Max_Wackersdorf_a_0618.xrk"
+        WriteRun(file, 7, "A", "B", "C", "D", "E", "F", "G", "H", "I", "J", "K")
+        Dim lines = ReadAIMDump()
+
+        Assert.Contains("Channel 10 name : K Unit : u", lines)
+        Assert.Contains("Lap 6 - start 600 (s) - duration 66 (s)", lines)
+        Assert.Contains("sample count : 7", lines)
+        Assert.Contains("600 : 610", lines)
+        Assert.Contains("result : 7", lines)
+
+        ' Without the file nothing is read, and the close status still ends the dump.
+        IO.File.Delete(file)
+        Assert.Contains("Laps 0", ReadAIMDump())
+    End Sub
+
+    Private Function ReadAIMDump() As String()
         Dim dump As New IO.StringWriter
         Dim listener As New TextWriterTraceListener(dump)
         Trace.Listeners.Add(listener)
@@ -13,14 +28,8 @@ Public Class AIMTests
         Finally
             Trace.Listeners.Remove(listener)
         End Try
-        Dim lines = dump.ToString().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
-
-        Assert.Contains("Channel 10 name : K Unit : u", lines)
-        Assert.Contains("Lap 6 - start 600 (s) - duration 66 (s)", lines)
-        Assert.Contains("sample count : 7", lines)
-        Assert.Contains("600 : 610", lines)
-        Assert.Contains("result : 7", lines)
-    End Sub
+        Return dump.ToString().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+    End Function
 
     <Fact>
     Public Sub GetDateAndTime_GivesTheRunsDateAndTime()
