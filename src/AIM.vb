@@ -149,8 +149,7 @@ Public Class AIM
     End Function
 
     Public Shared Function get_date_and_time(ByVal idx As Integer) As tm
-        Dim DT As tm = Marshal.PtrToStructure(get_date_and_time_ptr(idx), GetType(tm))
-        Return DT
+        Return Marshal.PtrToStructure(get_date_and_time_ptr(idx), GetType(tm))
     End Function
 
     ''' <summary>
@@ -276,8 +275,6 @@ Public Class AIM
     ''' closes the file. Both lists are cleared first so that repeated calls do not add duplicates.
     ''' </summary>
     Public Shared Sub GetLaps()
-        Dim RunData As String = ""
-
         AIM_Run_Laps.Clear()
         AIMDatabase.Laps1.Items.Clear()
 
